@@ -58,6 +58,8 @@ Public Class Fom_Miruzo
 		Call IniSet_rtn()
         'ウインドウ設定読み込み
         Ctl_WinPos.LoadWinPos(Me)
+		' Mono scales PicBox1 after the form's own scaling has already resized it to the client area.
+		PicBox1.Size = Me.ClientSize
 		'ブックマークを開く
 		Timer2.Interval = 1
 		Timer2.Enabled = True
