@@ -14,7 +14,11 @@ Module Ctl_Image
         Dim stream As New IO.FileStream(Openimage, IO.FileMode.Open, IO.FileAccess.Read)
 
         Try
-            GetImage = System.Drawing.Image.FromStream(stream)
+            ' A 32bpp copy that no longer needs the stream: libgdiplus crashes when a 24bpp image
+            ' that has been drawn is turned by RotateFlip.
+            Dim original As System.Drawing.Image = System.Drawing.Image.FromStream(stream)
+            GetImage = New Bitmap(original)
+            original.Dispose()
         Catch
             MsgBox("(W0020)" + vbCr + "エラー番号:" + CStr(Err.Number) + vbCr + Err.Description, MsgBoxStyle.Exclamation)
         End Try

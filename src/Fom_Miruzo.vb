@@ -800,7 +800,7 @@ Public Class Fom_Miruzo
                 If DirName.Chars(DirName.Length - 1) <> System.IO.Path.DirectorySeparatorChar Then
                     DirName = DirName + System.IO.Path.DirectorySeparatorChar
                 End If
-                DirName = DirName + "壁紙\"
+                DirName = DirName + "壁紙" + System.IO.Path.DirectorySeparatorChar
                 If Ctl_FileAccess.ChkDir(DirName) = False Then
                     Call System.IO.Directory.CreateDirectory(DirName)
                 End If

@@ -454,7 +454,6 @@ Partial Class Form2
 		'
 		'Ok_But
 		'
-		Me.Ok_But.DialogResult = System.Windows.Forms.DialogResult.OK
 		Me.Ok_But.Location = New System.Drawing.Point(152, 384)
 		Me.Ok_But.Name = "Ok_But"
 		Me.Ok_But.Size = New System.Drawing.Size(88, 32)

@@ -193,8 +193,8 @@ Public Class Form2
 			ErrFlg = True
 		End If
 
-		' Closing is cancelled while ErrFlg is True, so the dialog stays open for correction even
-		' though Ok_But carries DialogResult.OK.
+		' Closing is cancelled while ErrFlg is True, so the dialog stays open for correction. Ok_But
+		' carries no DialogResult: Mono closes a modal form as soon as that is set, before this check.
 		Me.Close()																	'フォームを閉じる
 
 	End Sub

@@ -19,6 +19,7 @@ Public MustInherit Class Harness
         Directory.CreateDirectory(Work)
         File.Delete(IniPath)
         File.Delete(ItlPath)
+        If Directory.Exists(Path.Combine(ExeDir, "BookMark")) Then Directory.Delete(Path.Combine(ExeDir, "BookMark"), True)
         main.OpenImage = New ArrayList
         main.PicPoint = 0
     End Sub
@@ -52,6 +53,10 @@ Public MustInherit Class Harness
         Return Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), section, key, "")
     End Function
 
+    Protected Shared Sub SetIni(ByVal section As String, ByVal key As String, ByVal value As String)
+        Ctl_Ini.SetIniData(Ctl_Ini.GetIniPath(), section, key, value)
+    End Sub
+
     ''' <summary>Creates, keeps and shows the main window as Sub Main does, and lets its start-up run</summary>
     Protected Shared Function Start() As Fom_Miruzo
         main.Fom_Miruzo = New Fom_Miruzo
@@ -61,10 +66,10 @@ Public MustInherit Class Harness
     End Function
 
     ''' <summary>Runs the message loop until the condition holds</summary>
-    Protected Shared Sub Pump(ByVal condition As Func(Of Boolean))
+    Protected Shared Sub Pump(ByVal condition As Func(Of Boolean), <Runtime.CompilerServices.CallerLineNumber> Optional ByVal line As Integer = 0)
         Dim limit As Date = Date.Now.AddSeconds(20)
         Do Until condition()
-            If Date.Now > limit Then Throw New TimeoutException()
+            If Date.Now > limit Then Throw New TimeoutException("waited at line " & line)
             Application.DoEvents()
             Threading.Thread.Sleep(5)
         Loop
@@ -75,13 +80,11 @@ Public MustInherit Class Harness
         Dim t As New Timer With {.Interval = 50}
         Responders.Add(t)
         AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If f.Modal AndAlso f.Visible Then
-                                       t.Dispose()
-                                       act(f)
-                                       Exit For
-                                   End If
-                               Next
+                               Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                               If f IsNot Nothing Then
+                                   t.Dispose()
+                                   act(f)
+                               End If
                            End Sub
         t.Start()
     End Sub
@@ -89,6 +92,25 @@ Public MustInherit Class Harness
     ''' <summary>Answers the next modal window with result</summary>
     Protected Shared Sub Answer(ByVal result As DialogResult)
         OnModal(Sub(f) f.DialogResult = result)
+    End Sub
+
+    ''' <summary>The text of a message box</summary>
+    Protected Shared Function Message(ByVal box As Form) As String
+        Return CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box))
+    End Function
+
+    ''' <summary>The common dialog (file, colour) that a modal window belongs to</summary>
+    Protected Shared Function Owner(ByVal f As Form) As CommonDialog
+        Return CType(f.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), CommonDialog)
+    End Function
+
+    ''' <summary>Types name into the next file dialog and presses its Open or Save button</summary>
+    Protected Shared Sub ChooseFile(ByVal name As String)
+        OnModal(Sub(f)
+                    Dim field As Func(Of String, Object) = Function(n) GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Owner(f))
+                    CType(field("fileNameComboBox"), ComboBox).Text = name
+                    CType(field("openSaveButton"), Button).PerformClick()
+                End Sub)
     End Sub
 
     ''' <summary>Calls a private member of the main window, as its events do</summary>

@@ -27,7 +27,7 @@ Public Class ViewerTests
     <Fact>
     Public Sub J2_StartWithoutArgumentResumesTheLastListAndImage()
         Dim list() As String = {Picture("a.png"), Picture("b.png"), Picture("c.png")}
-        Ctl_Ini.SetIniData(Ctl_Ini.GetIniPath(), "Option", "EndMsg", "0")
+        SetIni("Option", "EndMsg", "0")
         Start()
         main.OpenImage.AddRange(list)
         main.PicPoint = 1
