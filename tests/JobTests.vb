@@ -32,7 +32,7 @@ Public Class JobTests
     Public Sub J5_DropReplacesTheListUnlessNothingUsableIsDropped()
         Dim a As String = Picture("a.png"), b As String = Picture("d/b.png")
         Dim f As Fom_Miruzo = Start()
-        Drop(Work)
+        Drop(Path.Combine(Work, "d"), a)
         Assert.Equal({a, b}, main.OpenImage.ToArray())
         Assert.Equal(Work, Ini("OpenIni", "OpenDir"))
 

@@ -44,7 +44,8 @@ Public Class ViewerTests
 
     <Fact>
     Public Sub J3_PagingWrapsAtBothEnds()
-        Start()
+        Dim f As Fom_Miruzo = Start()
+        Assert.Equal(f.ClientSize, f.PicBox1.Size)
         main.OpenImage.AddRange({Picture("a.png", 10), Picture("b.png", 20), Picture("c.png", 30)})
         Press(Keys.Enter)
         Press(Keys.Left)
@@ -56,6 +57,12 @@ Public Class ViewerTests
         Press(Keys.NumPad4)
         Press(Keys.Left)
         Assert.Equal(2, main.PicPoint)
+    End Sub
+
+    <Fact>
+    Public Sub Fit_KeepsTheAspectAndCentresInTheBox()
+        Assert.Equal(New Rectangle(100, 0, 400, 600), Ctl_Image.getAngle(New Size(600, 600), New Size(200, 300)))
+        Assert.Equal(New Rectangle(0, 150, 600, 300), Ctl_Image.getAngle(New Size(600, 600), New Size(400, 200)))
     End Sub
 
     <Fact>
