@@ -5,8 +5,4 @@ Public Class Fom_About
         VersionLabel.Text = "Version " & GetType(Fom_About).Assembly.GetName().Version.ToString()
     End Sub
 
-    Private Sub OkButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OkButton.Click
-        Close()
-    End Sub
-
 End Class

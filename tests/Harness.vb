@@ -37,14 +37,12 @@ Public MustInherit Class Harness
         Directory.Delete(Work, True)
     End Sub
 
-    ''' <summary>Writes a picture of the given size, in the format of its extension</summary>
+    ''' <summary>Writes a PNG picture of the given size</summary>
     Protected Function Picture(ByVal name As String, Optional ByVal width As Integer = 40, Optional ByVal height As Integer = 30) As String
         Dim file As String = Path.Combine(Work, name)
         Directory.CreateDirectory(Path.GetDirectoryName(file))
         Using bmp As New Bitmap(width, height)
-            Dim format As Imaging.ImageFormat = Imaging.ImageFormat.Png
-            If file.ToUpper.EndsWith(".BMP") Then format = Imaging.ImageFormat.Bmp
-            bmp.Save(file, format)
+            bmp.Save(file, Imaging.ImageFormat.Png)
         End Using
         Return file
     End Function
@@ -114,9 +112,9 @@ Public MustInherit Class Harness
     End Sub
 
     ''' <summary>Calls a private member of the main window, as its events do</summary>
-    Protected Shared Function Invoke(ByVal name As String, ParamArray ByVal args() As Object) As Object
-        Return GetType(Fom_Miruzo).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main.Fom_Miruzo, args)
-    End Function
+    Protected Shared Sub Invoke(ByVal name As String, ParamArray ByVal args() As Object)
+        GetType(Fom_Miruzo).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main.Fom_Miruzo, args)
+    End Sub
 
     ''' <summary>The image that the main window draws</summary>
     Protected Shared Function Shown() As Image
