@@ -441,13 +441,14 @@ Public Class Fom_Miruzo
     End Sub
 
     ''' <summary>
-    ''' KeyState 1 is the left button alone. Any other value, such as the left button with Shift (1
-    ''' + 4) or Ctrl (1 + 8), matches neither case and leaves Effect untouched.
+    ''' KeyState 1 is the left button alone; 0 is a drop from another program, which Mono reports
+    ''' with no button, and is taken as the left button. Any other value, such as the left button
+    ''' with Shift (1 + 4) or Ctrl (1 + 8), matches neither case and leaves Effect untouched.
     ''' </summary>
     Private Sub Fom_Miruzo_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter, Me.DragEnter
         Select Case e.KeyState
             '　１はマウスの左ボタン
-            Case 1
+            Case 0, 1
                 'Explorer上でドラッグされている場合
                 If e.Data.GetDataPresent(DataFormats.FileDrop) Then
                     'ドラッグされたデータがファイルの場合は、コピーとする

@@ -7,8 +7,12 @@ Public Class JobTests
 
     Private Shared ReadOnly ShiftJis As Encoding = Encoding.GetEncoding("Shift_JIS")
 
+    ''' <summary>Drags in with no button, as Mono reports a drop from another program, and drops</summary>
     Private Shared Sub Drop(ParamArray ByVal paths() As String)
-        Invoke("Fom_Miruzo_DragDrop", main.Fom_Miruzo, New DragEventArgs(New DataObject(DataFormats.FileDrop, paths), 1, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, paths), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None)
+        Invoke("Fom_Miruzo_DragEnter", main.Fom_Miruzo, e)
+        Assert.Equal(DragDropEffects.Copy, e.Effect)
+        Invoke("Fom_Miruzo_DragDrop", main.Fom_Miruzo, e)
     End Sub
 
     Private Shared Function Pixel(ByVal x As Integer, ByVal y As Integer) As Integer
@@ -40,6 +44,10 @@ Public Class JobTests
         Drop(Path.Combine(Work, "note.txt"))
         Assert.Equal({a, b}, main.OpenImage.ToArray())
         Assert.True(f.AllowDrop)
+
+        Dim right As New DragEventArgs(New DataObject(DataFormats.FileDrop, {a}), 2, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
+        Invoke("Fom_Miruzo_DragEnter", f, right)
+        Assert.Equal(DragDropEffects.None, right.Effect)
     End Sub
 
     <Fact>
