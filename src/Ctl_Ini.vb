@@ -58,14 +58,14 @@ Module Ctl_Ini
                                ByRef strKey As String, ByRef strValue As String) As Boolean
 
         ' Nothing as the value deletes the key; strValue is not used.
-        IniFileHandler.WritePrivateProfileString(strSection, strKey, Nothing, strFileName)
+        DelIniKey = CBool(IniFileHandler.WritePrivateProfileString(strSection, strKey, Nothing, strFileName))
 
     End Function
     Public Function DelIniSection(ByRef strFileName As String, ByRef strSection As String,
                                ByRef strKey As String, ByRef strValue As String) As Boolean
 
         ' Nothing as the key name deletes the whole section with all its keys.
-        IniFileHandler.WritePrivateProfileString(strSection, Nothing, Nothing, strFileName)
+        DelIniSection = CBool(IniFileHandler.WritePrivateProfileString(strSection, Nothing, Nothing, strFileName))
 
     End Function
 #End Region

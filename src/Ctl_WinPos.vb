@@ -46,8 +46,9 @@ Module Ctl_WinPos
         ' it suits closing time.
         With GetForm
             ' The enum is written as its number, for example "2" for Maximized; the key name
-            ' "WindowsState" must match LoadWinPos.
-            SetIniData(GetIniPath(), "WinPos", "WindowsState", .WindowState)
+            ' "WindowsState" must match LoadWinPos. Minimized is saved as Normal, so the next start
+            ' does not open minimised.
+            SetIniData(GetIniPath(), "WinPos", "WindowsState", If(.WindowState = FormWindowState.Minimized, FormWindowState.Normal, .WindowState))
             SetIniData(GetIniPath(), "WinPos", "FormBorderStyle", .FormBorderStyle)
             .WindowState = FormWindowState.Normal
             .FormBorderStyle = FormBorderStyle.Sizable

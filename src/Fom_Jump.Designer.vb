@@ -8,6 +8,7 @@ Partial Class Fom_Jump
         If disposing AndAlso components IsNot Nothing Then
             components.Dispose()
         End If
+        If disposing AndAlso _image IsNot Nothing Then _image.Dispose()
         MyBase.Dispose(disposing)
     End Sub
 

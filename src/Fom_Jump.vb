@@ -93,7 +93,8 @@ Public Class Fom_Jump
 
     Private Sub PageList_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) _
         Handles PageList.SelectedIndexChanged
-        ' The previous preview is released before each new one is loaded.
+        ' The previous preview is released before each new one is loaded, and the last one when
+        ' the dialog is disposed.
         If Not _image Is Nothing Then
             _image.Dispose()
         End If

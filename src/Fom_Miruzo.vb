@@ -819,7 +819,7 @@ Public Class Fom_Miruzo
                 WallpaperChanger.SetWallpaper(DirName, WallpaperLocation.Center)
 
                 myGraphics.Dispose()
-                Me.PicBox2.Dispose()
+                Me.PicBox2.Image.Dispose()
             End If
         End If
     End Sub
@@ -828,9 +828,9 @@ Public Class Fom_Miruzo
         Dim dlg As Form2 = New Form2
         dlg.TabCon1.SelectedIndex = opIdx
         dlg.ShowDialog(Me)
+        opIdx = dlg.TabCon1.SelectedIndex
         dlg.Dispose()
         Call IniSet_rtn()
-        opIdx = dlg.TabCon1.SelectedIndex
     End Sub
 
     Private Sub Menu180_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Menu180.Click
@@ -953,10 +953,11 @@ Public Class Fom_Miruzo
 			' The slideshow is stopped before the message box, so Timer1 cannot tick while the box
 			' is open.
 			MsgBox("(W0010)" & vbCr & "ファイルが存在しません。" & vbCrLf & CStr(main.OpenImage(CInt(main.PicPoint))), vbExclamation)
-            ' Entries that no longer exist are dropped and the viewer moves on; NextCount_rtn
-            ' calls back into this method.
+            ' Entries that no longer exist are dropped and the viewer moves on to the entry that now
+            ' holds this slot; an emptied list leaves only the background.
             main.OpenImage = ExtensionChk(main.OpenImage, False)
-            Call NextCount_rtn()
+            PicCtr = main.OpenImage.Count - 1
+            If PicCtr > -1 Then Call PicRead_rtn() Else Me.Refresh()
         End If
 
 
@@ -988,9 +989,9 @@ Public Class Fom_Miruzo
         End Select
 
         If Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), "Option", "AntiAlias", CStr(0)) = result Then
-            Me.PicBox1.CreateGraphics.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
+            e.Graphics.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
         Else
-            Me.PicBox1.CreateGraphics.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.HighQuality
+            e.Graphics.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.HighQuality
         End If
         ' Gradient angles chosen by the Gradation option 0-3; any other value falls back to index
         ' 1 (45°). For example, Gradation 2 gives 180°.

@@ -11,12 +11,15 @@ Public Class Fom_Print
     ''' </summary>
     Private SelectPoint() As Long
     Private SelectPointCount As Long
+    ''' <summary>The index in SelectPoint of the page that the next PrintPage call draws</summary>
+    Private PagePoint As Long
     Private PrintDocument1 As New PrintDocument
 #End Region
 
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        AddHandler PrintDocument1.PrintPage, AddressOf Me.PrintDocument1_PrintPage
     End Sub
 
     Private Sub Fom_Print_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -53,6 +56,7 @@ Public Class Fom_Print
     Private Sub Ok_Button_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Ok_Button.Click
         Const right As Boolean = True
         If PageList.SelectedIndex > -1 And Me.Enabled = right Then
+            SelectPointCount = PageList.SelectedIndices.Count - 1
             For int1 As Long = 0 To SelectPointCount
                 ReDim Preserve SelectPoint(int1)
                 SelectPoint(int1) = PageList.SelectedIndices.Item(int1)
@@ -148,7 +152,7 @@ Public Class Fom_Print
     End Sub
 
     Private Sub PrinterIni_rtn()
-        AddHandler PrintDocument1.PrintPage, AddressOf Me.PrintDocument1_PrintPage
+        PagePoint = 0
 
         Dim PDoc As New PrintDocument
         Dim NowPrinter As String = PDoc.PrinterSettings.PrinterName()  '現在使用中のプリンター
@@ -207,7 +211,7 @@ Public Class Fom_Print
         Const right As Boolean = True
         e.Graphics.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic   '補間方法
 
-        For int1 As Long = 0 To SelectPointCount
+        For int1 As Long = PagePoint To SelectPointCount
             Me._Image = Ctl_Image.GetImage(main.OpenImage.Item(SelectPoint(int1)))
 
             ' Width and height are read after this turn, so a wide image is sized as a tall one
@@ -258,15 +262,17 @@ Public Class Fom_Print
 
             e.Graphics.DrawImage(Me._Image, LeftMargin, TopMargin, PicWidth, PicHeight)	'イメージを描画
 
-            ' HasMorePages is set on each pass, so only the value from the last pass reaches the
-            ' print job.
+            ' Each sheet takes one page: with pages left, the next call goes on from the next one.
             If int1 < SelectPointCount Then '印刷項目に残りがある場合は
                 e.HasMorePages = True    '次ページありとする
+                PagePoint = int1 + 1
             Else                            '印刷項目がない場合は
                 e.HasMorePages = False   '次ページなしとする
+                PagePoint = 0
             End If
             ' The image is disposed after each draw, so every pass loads it again from its file.
             Me._Image.Dispose()
+            If e.HasMorePages Then Exit For
         Next
     End Sub
 End Class

@@ -120,6 +120,11 @@ Public Class Form2
 		PicSample1.BackColor() = System.Drawing.ColorTranslator.FromHtml(Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), "Option", "BackColor1", "#1C2242"))				'背景色1読み込み
 		PicSample2.BackColor() = System.Drawing.ColorTranslator.FromHtml(Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), "Option", "BackColor2", "White"))					'背景色2読み込み
 		BackPatternList.SelectedIndex = Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), "Option", "Gradation", 1)
+		' Print settings, with the defaults that Fom_Print reads.
+		PrinterList.Text = Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), "Print", "PrinterName", PresentPrinter)
+		PaperSizeList.Text = Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), "Print", "PaperSize", "A4")
+		VerticalSet.Checked = Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), "Print", "Vertical", -1)
+		HorizontalSet.Checked = Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), "Print", "Horizontal", -1)
 	End Sub
 
 #End Region
@@ -148,6 +153,8 @@ Public Class Form2
 
 	Private Sub Reflection_but_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Reflection_but.Click
 		Const NUMERIC As Boolean = True					'数値かどうかのフラグ
+
+		ErrFlg = False				'エラーフラグ
 
 		'入力された値は0より大きいか
 		If IsNumeric(Timer_txt.Text) = NUMERIC Then									'数値であることの条件
@@ -264,6 +271,7 @@ Public Class Form2
 		If MyColor.ShowDialog() = DialogResult.OK Then					'"OK"が押された時
 			PicSample1.BackColor() = MyColor.Color()		'色を反映
 		End If
+		MyColor.Dispose()
 
 	End Sub
 
@@ -278,6 +286,7 @@ Public Class Form2
 		If MyColor.ShowDialog() = DialogResult.OK Then					'"OK"が押された時
 			PicSample2.BackColor() = MyColor.Color()		'色を反映
 		End If
+		MyColor.Dispose()
 
 	End Sub
 

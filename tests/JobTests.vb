@@ -1,7 +1,7 @@
 Imports System.Drawing.Imaging
 Imports System.Text
 
-''' <summary>J4-J9, J11, J12, J18 and J19: the viewer's own jobs, through its keys and menus</summary>
+''' <summary>J4-J9, J11, J12, J18, J19 and printing: the viewer's own jobs, through its keys and menus</summary>
 Public Class JobTests
     Inherits Harness
 
@@ -173,6 +173,8 @@ Public Class JobTests
 
     <Fact>
     Public Sub J11_OptionsApplyAtOnceAndRefuseAZeroInterval()
+        SetIni("Print", "PaperSize", "A5")
+        SetIni("Print", "Vertical", "0")
         Dim f As Fom_Miruzo = Start()
         Dim shown As String = Nothing, filtered As String = Nothing, stepped As String = Nothing
         Dim applied As Integer, refusal As String = Nothing, stayed As Boolean
@@ -214,6 +216,28 @@ Public Class JobTests
         Assert.Equal("4", Ini("Option", "Interval"))
         Assert.Equal(4000, f.Timer1.Interval)
         Assert.Equal("Red", Ini("Option", "BackColor2"))
+        Assert.Equal({"PDF", "A5", "0", "-1"}, {"PrinterName", "PaperSize", "Vertical", "Horizontal"}.Select(Function(k) Ini("Print", k)))
+    End Sub
+
+    <Fact>
+    Public Sub Print_EachChosenPageTakesASheetOfItsOwn()
+        Dim colours() As Color = {Color.Red, Color.Lime, Color.Blue}
+        For Each c As Color In colours
+            Dim file As String = Path.Combine(Work, c.Name & ".png")
+            Using bmp As New Bitmap(30, 40), g As Graphics = Graphics.FromImage(bmp)
+                g.Clear(c)
+                bmp.Save(file)
+            End Using
+            main.OpenImage.Add(file)
+        Next
+        Dim p As New Fom_Print
+        p.Show()
+        p.RBut_AllPage.Checked = True
+        Dim sheets As New Printing.PreviewPrintController
+        CType(GetType(Fom_Print).GetField("PrintDocument1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(p), Printing.PrintDocument).PrintController = sheets
+        p.Ok_Button.PerformClick()
+        Dim drawn As IEnumerable(Of Integer) = sheets.GetPreviewPageInfo().Select(Function(i) CType(i.Image, Bitmap).GetPixel(i.Image.Width \ 2, i.Image.Height \ 2).ToArgb())
+        Assert.Equal(colours.Select(Function(c) c.ToArgb()), drawn)
     End Sub
 
     <Fact>

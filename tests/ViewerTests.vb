@@ -57,6 +57,20 @@ Public Class ViewerTests
         Press(Keys.NumPad4)
         Press(Keys.Left)
         Assert.Equal(2, main.PicPoint)
+
+        File.Delete(CStr(main.OpenImage(1)))
+        Press(Keys.Right)
+        Answer(DialogResult.OK)
+        Press(Keys.Right)
+        Assert.Equal(2, main.OpenImage.Count)
+        Assert.Equal(30, Shown().Width)
+        File.Delete(CStr(main.OpenImage(0)))
+        Answer(DialogResult.OK)
+        Press(Keys.Left)
+        File.Delete(CStr(main.OpenImage(0)))
+        Answer(DialogResult.OK)
+        Press(Keys.Enter)
+        Assert.Equal(0, main.OpenImage.Count)
     End Sub
 
     <Fact>
