@@ -37,11 +37,12 @@ Public MustInherit Class Harness
         Directory.Delete(Work, True)
     End Sub
 
-    ''' <summary>Writes a PNG picture of the given size</summary>
-    Protected Function Picture(ByVal name As String, Optional ByVal width As Integer = 40, Optional ByVal height As Integer = 30) As String
+    ''' <summary>Writes a PNG picture of the given size, filled with colour (transparent by default)</summary>
+    Protected Function Picture(ByVal name As String, Optional ByVal width As Integer = 40, Optional ByVal height As Integer = 30, Optional ByVal colour As Color = Nothing) As String
         Dim file As String = Path.Combine(Work, name)
         Directory.CreateDirectory(Path.GetDirectoryName(file))
-        Using bmp As New Bitmap(width, height)
+        Using bmp As New Bitmap(width, height), g As Graphics = Graphics.FromImage(bmp)
+            g.Clear(colour)
             bmp.Save(file, Imaging.ImageFormat.Png)
         End Using
         Return file

@@ -222,14 +222,7 @@ Public Class JobTests
     <Fact>
     Public Sub Print_EachChosenPageTakesASheetOfItsOwn()
         Dim colours() As Color = {Color.Red, Color.Lime, Color.Blue}
-        For Each c As Color In colours
-            Dim file As String = Path.Combine(Work, c.Name & ".png")
-            Using bmp As New Bitmap(30, 40), g As Graphics = Graphics.FromImage(bmp)
-                g.Clear(c)
-                bmp.Save(file)
-            End Using
-            main.OpenImage.Add(file)
-        Next
+        main.OpenImage.AddRange(colours.Select(Function(c) Picture(c.Name & ".png", 30, 40, c)).ToArray())
         Dim p As New Fom_Print
         p.Show()
         p.RBut_AllPage.Checked = True
