@@ -189,7 +189,6 @@ Public Class Fom_Miruzo
 		Call ChangeWindow_rtn()
 	End Sub
 	Private Sub Fom_Miruzo_Resize(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
-		Dim result As Boolean = True
 		PicBox1.Visible = False
 		If Me.WindowState = FormWindowState.Maximized Then
 			If Me.FormBorderStyle = FormBorderStyle.None Then
@@ -212,7 +211,7 @@ Public Class Fom_Miruzo
 		PicBox1.Visible = True
 		' A running slideshow pauses while minimized and resumes on restore; Timer1 is touched
 		' only while MenuSlide is checked.
-		If Me.MenuSlide.Checked = result Then
+		If Me.MenuSlide.Checked = True Then
 			If Me.WindowState = FormWindowState.Minimized Then
 				Timer1.Enabled = False
 			Else
@@ -223,10 +222,9 @@ Public Class Fom_Miruzo
 
 	Private Sub Fom_Miruzo_Closing(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 		Dim sFname As String = Ctl_Ini.GetIniPath()
-		Dim result As Boolean = True
 
 		'終了メッセージ
-		If Ctl_Ini.GetIniData(sFname, "Option", "EndMsg", CStr(-1)) = result Then
+		If Ctl_Ini.GetIniData(sFname, "Option", "EndMsg", CStr(-1)) = True Then
 			If MsgBox("終了しますか?", 36) = MsgBoxResult.Yes Then
 				Call End_rtn()
 			Else
@@ -239,7 +237,6 @@ Public Class Fom_Miruzo
 
 	Private Sub End_rtn()
         Dim sFname As String = Ctl_Ini.GetIniPath()
-        Dim result As Boolean = True
 
 		Me.Visible = False
         'ウインドウ設定保存
@@ -250,9 +247,9 @@ Public Class Fom_Miruzo
             Ctl_WinPos.SaveWinPos(Me)
         End If
 		'ブックマーク保存
-        If Ctl_Ini.GetIniData(sFname, "Option", "BookMark", CStr(-1)) = result Then
+        If Ctl_Ini.GetIniData(sFname, "Option", "BookMark", CStr(-1)) = True Then
 			Call SaveBookMark_rtn(itlPath)
-        ElseIf Ctl_FileAccess.ChkDir(itlPath) = result Then
+        ElseIf Ctl_FileAccess.ChkDir(itlPath) = True Then
             System.IO.File.Delete(itlPath)
         End If
         '後処理
@@ -266,16 +263,15 @@ Public Class Fom_Miruzo
     ''' the top level, since the recursive call passes False.
     ''' </summary>
     Private Function ExtensionChk(ByVal strTbl As ArrayList, ByVal LinkFlg As Boolean) As ArrayList
-        Dim result As Boolean = True
         Dim i As Long
         Dim Ext As String
         Dim dataset As ArrayList = New ArrayList
         Dim nest As ArrayList = New ArrayList
 
         For i = 0 To strTbl.Count - 1
-            If Ctl_FileAccess.ChkDir(strTbl(i)) = result Then
+            If Ctl_FileAccess.ChkDir(strTbl(i)) = True Then
                 Ext = Ctl_FileAccess.GetExtension(UCase(CStr(strTbl(i))))
-                If Ext = ".LNK" And LinkFlg = result Then
+                If Ext = ".LNK" And LinkFlg = True Then
                     ' Only a shortcut whose attributes are exactly Archive is resolved. With any
                     ' other attribute bit set it stays a .LNK entry and is dropped by the
                     ' extension test.
@@ -283,7 +279,7 @@ Public Class Fom_Miruzo
                         ' The resolved target is written back into strTbl, so the caller's list
                         ' changes as well.
                         strTbl(i) = Ctl_ShortCutFile.GetSPath(strTbl(i))
-                        If Ctl_FileAccess.ChkDir(strTbl(i)) <> result Then
+                        If Ctl_FileAccess.ChkDir(strTbl(i)) <> True Then
                             Continue For
                         End If
                         Ext = Ctl_FileAccess.GetExtension(UCase(CStr(strTbl(i))))
@@ -365,8 +361,7 @@ Public Class Fom_Miruzo
 	End Sub
 
 	Private Sub SaveBookMark_rtn(ByVal FileName As String)
-		Dim result As Boolean = True
-		If Ctl_FileAccess.ChkFile(FileName) = result Then
+		If Ctl_FileAccess.ChkFile(FileName) = True Then
 			' An older file is removed first, so an empty list leaves no bookmark file at all.
 			File.Delete(FileName)
 		End If
@@ -392,24 +387,21 @@ Public Class Fom_Miruzo
 	''' wins.
 	''' </summary>
 	Private Sub LoadBookMark_rtn(ByVal FileName As String)
-		Dim result As Boolean = True
-		Dim vResult As Boolean
 		Dim reader As StreamReader
 		Dim Once As String
 		Dim TmpName As String
 		Dim tmpArray As ArrayList = New ArrayList
 
-		If Ctl_FileAccess.ChkFile(FileName) = result Then
+		If Ctl_FileAccess.ChkFile(FileName) = True Then
 
 			' The old list is copied out before clearing, so it can be restored when the bookmark
 			' yields no usable file.
 			tmpArray.AddRange(main.OpenImage.ToArray())
             main.OpenImage.Clear()
 
-			vResult = True
             reader = New System.IO.StreamReader(FileName, Encoding.GetEncoding("Shift_JIS"))
 			While reader.Peek <> -1
-				Once = reader.ReadLine().ToString()
+				Once = reader.ReadLine()
                 If Mid(Once, 1, 1) = "*" Then
                     TmpName = Mid(Once, 2, (Len(Once) - 1))
                 Else
@@ -421,7 +413,6 @@ Public Class Fom_Miruzo
             main.OpenImage = ExtensionChk(main.OpenImage, True)
 
             If main.OpenImage.Count > 0 Then
-                Once = CStr(main.OpenImage(0))
                 ' This is an exact string match against the filtered list. If the marked file is
                 ' gone or no "*" line was read, viewing starts at the first entry.
                 main.PicPoint = main.OpenImage.IndexOf(TmpName)
@@ -445,7 +436,7 @@ Public Class Fom_Miruzo
     ''' with no button, and is taken as the left button. Any other value, such as the left button
     ''' with Shift (1 + 4) or Ctrl (1 + 8), matches neither case and leaves Effect untouched.
     ''' </summary>
-    Private Sub Fom_Miruzo_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter, Me.DragEnter
+    Private Sub Fom_Miruzo_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter
         Select Case e.KeyState
             '　１はマウスの左ボタン
             Case 0, 1
@@ -467,7 +458,6 @@ Public Class Fom_Miruzo
     End Sub
 
     Private Sub Fom_Miruzo_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
-        Dim result As Boolean = True
         ' Further drops are refused while this one is processed.
         Me.AllowDrop = False
         Dim sFname As String
@@ -502,7 +492,7 @@ Public Class Fom_Miruzo
         sFname = Ctl_Ini.GetIniPath()
         ' Active defaults to -1 (True), which brings the window to the front by its title after a
         ' drop.
-        If Ctl_Ini.GetIniData(sFname, "Option", "Active", CStr(-1)) = result Then
+        If Ctl_Ini.GetIniData(sFname, "Option", "Active", CStr(-1)) = True Then
             AppActivate(Me.Text)
         End If
 
@@ -514,8 +504,6 @@ Public Class Fom_Miruzo
 	''' exists. Opening the menu also stops the slideshow.
 	''' </summary>
 	Protected Sub MyPopupEventHandler(ByVal sender As Object, ByVal e As EventArgs) Handles ContextMenu1.Popup
-		Dim result As Boolean = True
-
 		Me.MenuSave1.Visible = False
 		Me.MenuSave2.Visible = False
 		Me.MenuOpen2.Enabled = False
@@ -536,7 +524,7 @@ Public Class Fom_Miruzo
 		Me.MenuJump.Enabled = False
 
 		If PicCtr >= 0 Then
-			If Ctl_FileAccess.ChkFile(main.OpenImage(main.PicPoint)) = result Then
+			If Ctl_FileAccess.ChkFile(main.OpenImage(main.PicPoint)) = True Then
 				Me.MenuOpen2.Enabled = True
 				Me.MenuOpenEx.Enabled = True
 				Me.MenuPrint.Enabled = True
@@ -566,8 +554,7 @@ Public Class Fom_Miruzo
 #Region "Menu_Click"
 	Private Sub MenuSlide_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSlide.Click
 
-		Dim result As Boolean = True
-		If MenuSlide.Checked = result Then
+		If MenuSlide.Checked = True Then
 			MenuSlide.Checked = False
 			Timer1.Enabled = False
 		Else
@@ -704,9 +691,8 @@ Public Class Fom_Miruzo
     ''' the last image is followed by the first.
     ''' </summary>
     Private Sub NextCount_rtn()
-        Dim result As Boolean = True
         '次の画像
-        If PicCtr > 0 And Me.Enabled = result Then
+        If PicCtr > 0 And Me.Enabled = True Then
             main.PicPoint += 1
             Call PicRead_rtn()
         Else
@@ -717,9 +703,8 @@ Public Class Fom_Miruzo
     ''' Going back from the first image wraps to the last in PicRead_rtn.
     ''' </summary>
     Private Sub BackCount_rtn()
-        Dim result As Boolean = True
         '前の画像
-        If PicCtr > 0 And Me.Enabled = result Then
+        If PicCtr > 0 And Me.Enabled = True Then
             main.PicPoint -= 1
             Call PicRead_rtn()
         Else
@@ -732,32 +717,28 @@ Public Class Fom_Miruzo
     End Sub
 
     Private Sub MenuOpen2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuOpen2.Click
-        Dim result As Boolean = True
         If PicCtr >= 0 Then
 
-            If Ctl_FileAccess.ChkFile(main.OpenImage(CInt(main.PicPoint))) = result Then
+            If Ctl_FileAccess.ChkFile(main.OpenImage(CInt(main.PicPoint))) = True Then
                 Process.Start(CStr(main.OpenImage(CInt(main.PicPoint))))
             End If
         End If
     End Sub
 
     Private Sub MenuOpenEx_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuOpenEx.Click
-        Dim result As Boolean = True
-
         If PicCtr >= 0 Then
-            If Ctl_FileAccess.ChkFile(main.OpenImage(CInt(main.PicPoint))) = result Then
+            If Ctl_FileAccess.ChkFile(main.OpenImage(CInt(main.PicPoint))) = True Then
                 System.Diagnostics.Process.Start("EXPLORER.EXE", "/e,/select," & main.OpenImage(CInt(main.PicPoint)))
             End If
         End If
     End Sub
 
     Private Sub MenuProp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuProp.Click
-        Dim result As Boolean = True
         Dim lngRet As Integer
         Dim udtCInfo As Ctl_ShellExecuteEx.SHELLEXECUTEINFO
 
         If PicCtr >= 0 Then
-            If Ctl_FileAccess.ChkFile(main.OpenImage(CInt(main.PicPoint))) = result Then
+            If Ctl_FileAccess.ChkFile(main.OpenImage(CInt(main.PicPoint))) = True Then
                 With udtCInfo
                     .cbSize = Len(udtCInfo)
                     .fMask = (&H8 Or &H4)
@@ -788,10 +769,8 @@ Public Class Fom_Miruzo
     End Sub
 
     Private Sub MenuKabe_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuKabe.Click
-        Dim result As Boolean = True
-
         If MsgBox("表示中の画像を壁紙にしますか？", vbOKCancel) = MsgBoxResult.Ok Then
-            If Ctl_FileAccess.ChkDir(CStr(main.OpenImage(main.PicPoint))) = result Then
+            If Ctl_FileAccess.ChkDir(CStr(main.OpenImage(main.PicPoint))) = True Then
                 Dim bounds As Rectangle = Screen.GetBounds(Me)
                 Dim bds As Rectangle = Ctl_Image.getAngle(bounds.Size, _Image.Size)
                 Dim DirName As String
@@ -888,11 +867,10 @@ Public Class Fom_Miruzo
     End Sub
 
     Private Sub MenuHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuHelp.Click
-        Dim result As Boolean = True
         Dim Readme As String
         Readme = Ctl_FileAccess.GetDir(Ctl_Ini.GetIniPath()) & "\取扱説明書.txt"
 
-        If Ctl_FileAccess.ChkFile(Readme) = result Then
+        If Ctl_FileAccess.ChkFile(Readme) = True Then
             System.Diagnostics.Process.Start(Readme)
         End If
     End Sub
@@ -905,7 +883,6 @@ Public Class Fom_Miruzo
             infoText &= Environment.NewLine & " " & Info.FormatDescription & Chr(9) & "(" & Info.FilenameExtension & ")"
         Next
         MsgBox(infoText)
-        infoText = ""
     End Sub
 
     Private Sub MenuAbout_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuAbout.Click
@@ -926,7 +903,6 @@ Public Class Fom_Miruzo
     ''' file. An empty list returns at once and leaves _Image as it was.
     ''' </summary>
     Private Sub PicRead_rtn()
-        Dim result As Boolean = True
         PicCtr = main.OpenImage.Count - 1
 
         If Not (PicCtr >= 0) Then
@@ -944,7 +920,7 @@ Public Class Fom_Miruzo
         '描画
 
         If Not _Image Is Nothing Then Call Me._Image.Dispose()
-        If Ctl_FileAccess.ChkFile(main.OpenImage(CInt(main.PicPoint))) = result Then
+        If Ctl_FileAccess.ChkFile(main.OpenImage(CInt(main.PicPoint))) = True Then
             Me._Image = Ctl_Image.GetImage(main.OpenImage(CInt(main.PicPoint)))
 			Call Pic1Refresh_rtn()
 		Else
@@ -964,7 +940,6 @@ Public Class Fom_Miruzo
     End Sub
 
     Private Sub Picbox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PicBox1.Paint
-        Dim result As Boolean = True
 
         '補間方法設定
         Select Case DPI
@@ -988,7 +963,7 @@ Public Class Fom_Miruzo
                 e.Graphics.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.Default
         End Select
 
-        If Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), "Option", "AntiAlias", CStr(0)) = result Then
+        If Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), "Option", "AntiAlias", CStr(0)) = True Then
             e.Graphics.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
         Else
             e.Graphics.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.HighQuality
@@ -1013,7 +988,7 @@ Public Class Fom_Miruzo
         e.Graphics.DrawRectangle(pen, rec)
         If Me.PicBox1.Visible = True Then
             If PicCtr >= 0 Then
-                If Ctl_FileAccess.ChkFile(main.OpenImage(CInt(main.PicPoint))) = result Then
+                If Ctl_FileAccess.ChkFile(main.OpenImage(CInt(main.PicPoint))) = True Then
                     Try
                         e.Graphics.DrawImage(_Image, Ctl_Image.getAngle(Me.PicBox1.Size, _Image.Size))
                     Catch
@@ -1068,7 +1043,6 @@ Public Class Fom_Miruzo
 	''' runs only once.
 	''' </summary>
 	Private Sub Timer2_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer2.Tick
-		Dim result As Boolean = True
 		Timer2.Enabled = False
 		Me.AllowDrop = False
 
@@ -1090,8 +1064,8 @@ Public Class Fom_Miruzo
             Call Ctl_Ini.SetIniData(Ctl_Ini.GetIniPath(), "OpenIni", "OpenDir", _
                                     Ctl_FileAccess.GetDir(main.OpenImage(0)))
         Else
-            If (Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), "Option", "BookMark", CStr(-1)) = result) AndAlso _
-                    (Ctl_FileAccess.ChkDir(itlPath) = result) Then
+            If (Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), "Option", "BookMark", CStr(-1)) = True) AndAlso _
+                    (Ctl_FileAccess.ChkDir(itlPath) = True) Then
                 Call LoadBookMark_rtn(itlPath)
             End If
         End If
