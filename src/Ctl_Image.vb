@@ -60,33 +60,33 @@ Module Ctl_Image
         ' 画像の保存
         Dim file_ext As String
 
-        Dim CQuarity As Integer = 100
+        Dim CQuality As Integer = 100
 
         Dim myEncoderParameters As New System.Drawing.Imaging.EncoderParameters(1)
 
-        Dim myEncoderParameter As New System.Drawing.Imaging.EncoderParameter(System.Drawing.Imaging.Encoder.Quality, CQuarity)
+        Dim myEncoderParameter As New System.Drawing.Imaging.EncoderParameter(System.Drawing.Imaging.Encoder.Quality, CQuality)
         myEncoderParameters.Param(0) = myEncoderParameter
 
-        Dim jgpEncoder As System.Drawing.Imaging.ImageCodecInfo = GetEncoderInfo("image/jpeg")
+        Dim jpgEncoder As System.Drawing.Imaging.ImageCodecInfo = GetEncoderInfo("image/jpeg")
 
-        file_ext = jgpEncoder.FilenameExtension.Split(";"C)(0)
+        file_ext = jpgEncoder.FilenameExtension.Split(";"C)(0)
         file_ext = System.IO.Path.GetExtension(file_ext).ToLower
 
-        Dim msg_file As String = System.IO.Path.ChangeExtension(FileName, file_ext)
+        Dim save_file As String = System.IO.Path.ChangeExtension(FileName, file_ext)
 
-        myBitmap.Save(msg_file, jgpEncoder, myEncoderParameters)
+        myBitmap.Save(save_file, jpgEncoder, myEncoderParameters)
 
     End Sub
     ''' <summary>
     ''' The MIME type must match exactly. Nothing is returned when no encoder has it.
     ''' </summary>
-    Private Function GetEncoderInfo(ByVal mineType As String) As System.Drawing.Imaging.ImageCodecInfo
+    Private Function GetEncoderInfo(ByVal mimeType As String) As System.Drawing.Imaging.ImageCodecInfo
         Dim encoders() As System.Drawing.Imaging.ImageCodecInfo
         encoders = System.Drawing.Imaging.ImageCodecInfo.GetImageEncoders()
 
         Dim enc As System.Drawing.Imaging.ImageCodecInfo
         For Each enc In encoders
-            If enc.MimeType = mineType Then
+            If enc.MimeType = mimeType Then
                 Return enc
             End If
         Next enc
@@ -100,11 +100,11 @@ Module Ctl_Image
     ''' <param name="SizeP">PictureBoxのサイズインスタンス</param>
     ''' <param name="SizeI">表示したい画像のサイズインスタンス</param>
     ''' <returns>PictureBoxに表示すべき領域情報を含むRectangle構造体を返す</returns>
-    Public Function getAngle(ByVal SizeP As Size, ByVal SizeI As Size) _
+    Public Function GetDisplayRect(ByVal SizeP As Size, ByVal SizeI As Size) _
     As Rectangle
-        Dim hideg As Single
-        Dim vergd As Single
-        Dim dhnew As Single
+        Dim horizontal As Single
+        Dim vertical As Single
+        Dim scale As Single
         Dim l_sng_Left As Single
         Dim l_sng_Top As Single
         '画像は縦横比をそのままに get scale
@@ -112,26 +112,26 @@ Module Ctl_Image
         Dim IH As Long = SizeI.Height
 
         '仮スケール
-        hideg = SizeP.Width / IW
-        vergd = SizeP.Height / IH
+        horizontal = SizeP.Width / IW
+        vertical = SizeP.Height / IH
 
         '横か縦の枠にあわせる
-        If ((SizeP.Width - IW * vergd) < (SizeP.Height - IH * hideg)) Then
-            dhnew = hideg
+        If ((SizeP.Width - IW * vertical) < (SizeP.Height - IH * horizontal)) Then
+            scale = horizontal
         Else
-            dhnew = vergd
+            scale = vertical
         End If
 
         '本スケール
-        hideg = IW * dhnew
-        vergd = IH * dhnew
+        horizontal = IW * scale
+        vertical = IH * scale
 
         'センタリングの為の座標
-        l_sng_Left = (SizeP.Width - hideg) / 2
-        l_sng_Top = (SizeP.Height - vergd) / 2
+        l_sng_Left = (SizeP.Width - horizontal) / 2
+        l_sng_Top = (SizeP.Height - vertical) / 2
 
         '                          X座標     Y座標   幅        高さ
-        Dim rect As Rectangle = New Rectangle(l_sng_Left, l_sng_Top, hideg, vergd)
+        Dim rect As Rectangle = New Rectangle(l_sng_Left, l_sng_Top, horizontal, vertical)
         Return rect
     End Function
 End Module

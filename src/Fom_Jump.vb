@@ -49,7 +49,7 @@ Public Class Fom_Jump
     ''' <summary>
     ''' Repaints so the preview is redrawn to the new size.
     ''' </summary>
-    Private Sub Fom_Miruzo_Resize(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Resize
+    Private Sub Fom_Jump_Resize(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Resize
         Refresh()
     End Sub
 
@@ -141,10 +141,10 @@ Public Class Fom_Jump
             e.Graphics.Clear(Color.Transparent)
             Exit Sub
         End If
-        ' Drawn from the top-left corner at the size getAngle gives for the box's client area.
+        ' Drawn from the top-left corner at the size GetDisplayRect gives for the box's client area.
         e.Graphics.DrawImage(_image, 0, 0, _
-            Ctl_Image.getAngle(PicBox1.ClientSize, _image.Size).Width, _
-            Ctl_Image.getAngle(PicBox1.ClientSize, _image.Size).Height)
+            Ctl_Image.GetDisplayRect(PicBox1.ClientSize, _image.Size).Width, _
+            Ctl_Image.GetDisplayRect(PicBox1.ClientSize, _image.Size).Height)
     End Sub
 
 End Class

@@ -32,8 +32,8 @@ Partial Class Fom_Miruzo
 	Friend WithEvents MenuMinWindow As System.Windows.Forms.MenuItem
 	Friend WithEvents MenuOpen2 As System.Windows.Forms.MenuItem
 	Friend WithEvents MenuKabe As System.Windows.Forms.MenuItem
-	Friend WithEvents MenuR60 As System.Windows.Forms.MenuItem
-	Friend WithEvents MenuL60 As System.Windows.Forms.MenuItem
+	Friend WithEvents MenuR90 As System.Windows.Forms.MenuItem
+	Friend WithEvents MenuL90 As System.Windows.Forms.MenuItem
 	Friend WithEvents Menu180 As System.Windows.Forms.MenuItem
 	Friend WithEvents MenuItem8 As System.Windows.Forms.MenuItem
 	Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
@@ -90,8 +90,8 @@ Partial Class Fom_Miruzo
 		Me.MenuOpenEx = New System.Windows.Forms.MenuItem
 		Me.MenuEdit0 = New System.Windows.Forms.MenuItem
 		Me.MenuEdit1 = New System.Windows.Forms.MenuItem
-		Me.MenuR60 = New System.Windows.Forms.MenuItem
-		Me.MenuL60 = New System.Windows.Forms.MenuItem
+		Me.MenuR90 = New System.Windows.Forms.MenuItem
+		Me.MenuL90 = New System.Windows.Forms.MenuItem
 		Me.Menu180 = New System.Windows.Forms.MenuItem
 		Me.MenuOption = New System.Windows.Forms.MenuItem
 		Me.MenuItem5 = New System.Windows.Forms.MenuItem
@@ -247,18 +247,18 @@ Partial Class Fom_Miruzo
 		'MenuEdit1
 		'
 		Me.MenuEdit1.Index = 0
-		Me.MenuEdit1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuR60, Me.MenuL60, Me.Menu180})
+		Me.MenuEdit1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuR90, Me.MenuL90, Me.Menu180})
 		Me.MenuEdit1.Text = "回転する"
 		'
-		'MenuR60
+		'MenuR90
 		'
-		Me.MenuR60.Index = 0
-		Me.MenuR60.Text = "右90°"
+		Me.MenuR90.Index = 0
+		Me.MenuR90.Text = "右90°"
 		'
-		'MenuL60
+		'MenuL90
 		'
-		Me.MenuL60.Index = 1
-		Me.MenuL60.Text = "左90°"
+		Me.MenuL90.Index = 1
+		Me.MenuL90.Text = "左90°"
 		'
 		'Menu180
 		'

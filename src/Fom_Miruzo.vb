@@ -13,7 +13,7 @@ Public Class Fom_Miruzo
     ''' <summary>
     ''' Interpolation pattern 0-7 for Picbox1_Paint; other values fall back to Default.
     ''' </summary>
-    Dim DPI As Integer
+    Dim DrawingPattern As Integer
     Dim opIdx As Byte = 0
 
     ''' <summary>画像を格納する隠しフィールド</summary>
@@ -71,11 +71,11 @@ Public Class Fom_Miruzo
 
 		Dim Ext As String, ExtList As String
 
-		Dim imageEncoders() As System.Drawing.Imaging.ImageCodecInfo
+		Dim imageDecoders() As System.Drawing.Imaging.ImageCodecInfo
 		Dim Idx As Integer
-		imageEncoders = System.Drawing.Imaging.ImageCodecInfo.GetImageDecoders
+		imageDecoders = System.Drawing.Imaging.ImageCodecInfo.GetImageDecoders
 
-        For Each Info As System.Drawing.Imaging.ImageCodecInfo In imageEncoders
+        For Each Info As System.Drawing.Imaging.ImageCodecInfo In imageDecoders
             ExtensionFil1 &= Info.FilenameExtension & ";"
             ExtensionFil2 &= Info.FormatDescription & "|" & Info.FilenameExtension & "|"
             ' Splits a pattern list such as "*.BMP;*.DIB;*.RLE" into ".BMP", ".DIB" and ".RLE".
@@ -150,17 +150,17 @@ Public Class Fom_Miruzo
 			Case System.Windows.Forms.Keys.L
 				If PicCtr >= 0 Then
 					If eventArgs.Shift = True Then
-						MenuR60.PerformClick()
+						MenuR90.PerformClick()
 					Else
-						MenuL60.PerformClick()
+						MenuL90.PerformClick()
 					End If
 				End If
 			Case System.Windows.Forms.Keys.R
 				If PicCtr >= 0 Then
 					If eventArgs.Shift = True Then
-						MenuL60.PerformClick()
+						MenuL90.PerformClick()
 					Else
-						MenuR60.PerformClick()
+						MenuR90.PerformClick()
 					End If
 				End If
 			Case System.Windows.Forms.Keys.Delete
@@ -309,8 +309,8 @@ Public Class Fom_Miruzo
 		If PicCtr > -1 Then
 			If MsgBox(CStr(main.OpenImage(CInt(main.PicPoint))) & "を削除します。", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 				Dim lngErrCode As Integer
-				Dim ErrCode As Short = 80
-                lngErrCode = Ctl_SHFileOperation.ExKill(Me.Handle.ToInt32(), main.OpenImage(CInt(main.PicPoint)), ErrCode)
+				Dim DelFlg As Short = 80
+                lngErrCode = Ctl_SHFileOperation.ExKill(Me.Handle.ToInt32(), main.OpenImage(CInt(main.PicPoint)), DelFlg)
                 If lngErrCode = 0 Then
                     main.OpenImage.Remove(main.OpenImage(CInt(main.PicPoint)))
                     PicCtr = main.OpenImage.Count - 1
@@ -356,7 +356,7 @@ Public Class Fom_Miruzo
 		Timer1.Interval = Ctl_Ini.GetIniData(sFname, "Option", "Interval", CStr(3)) * 1000
 
 		' The default 4 maps to Bilinear in Picbox1_Paint.
-		DPI = Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), "Option", "DrawingPattern", CStr(4))
+		DrawingPattern = Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), "Option", "DrawingPattern", CStr(4))
 		Me.PicBox1.Refresh()
 	End Sub
 
@@ -388,7 +388,7 @@ Public Class Fom_Miruzo
 	''' </summary>
 	Private Sub LoadBookMark_rtn(ByVal FileName As String)
 		Dim reader As StreamReader
-		Dim Once As String
+		Dim LineText As String
 		Dim TmpName As String
 		Dim tmpArray As ArrayList = New ArrayList
 
@@ -401,11 +401,11 @@ Public Class Fom_Miruzo
 
             reader = New System.IO.StreamReader(FileName, Encoding.GetEncoding("Shift_JIS"))
 			While reader.Peek <> -1
-				Once = reader.ReadLine()
-                If Mid(Once, 1, 1) = "*" Then
-                    TmpName = Mid(Once, 2, (Len(Once) - 1))
+				LineText = reader.ReadLine()
+                If Mid(LineText, 1, 1) = "*" Then
+                    TmpName = Mid(LineText, 2, (Len(LineText) - 1))
                 Else
-                    main.OpenImage.Add(Once)
+                    main.OpenImage.Add(LineText)
                 End If
 			End While
 			reader.Close()
@@ -772,7 +772,7 @@ Public Class Fom_Miruzo
         If MsgBox("表示中の画像を壁紙にしますか？", vbOKCancel) = MsgBoxResult.Ok Then
             If Ctl_FileAccess.ChkDir(CStr(main.OpenImage(main.PicPoint))) = True Then
                 Dim bounds As Rectangle = Screen.GetBounds(Me)
-                Dim bds As Rectangle = Ctl_Image.getAngle(bounds.Size, _Image.Size)
+                Dim bds As Rectangle = Ctl_Image.GetDisplayRect(bounds.Size, _Image.Size)
                 Dim DirName As String
                 DirName = Ctl_FileAccess.GetDir(System.Reflection.Assembly.GetExecutingAssembly().Location)
                 ' GetDir may or may not end in a separator, so exactly one is added before the
@@ -824,7 +824,7 @@ Public Class Fom_Miruzo
         Call Pic1Refresh_rtn()
     End Sub
 
-    Private Sub MenuL60_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuL60.Click
+    Private Sub MenuL90_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuL90.Click
         _Image.RotateFlip(RotateFlipType.Rotate270FlipNone)
         main.ImageAngle = main.ImageAngle + 270
         If main.ImageAngle >= 360 Then main.ImageAngle = main.ImageAngle - 360
@@ -832,7 +832,7 @@ Public Class Fom_Miruzo
         Call Pic1Refresh_rtn()
     End Sub
 
-    Private Sub MenuR60_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuR60.Click
+    Private Sub MenuR90_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuR90.Click
         _Image.RotateFlip(RotateFlipType.Rotate90FlipNone)
         main.ImageAngle = main.ImageAngle + 90
         If main.ImageAngle >= 360 Then main.ImageAngle = main.ImageAngle - 360
@@ -877,9 +877,9 @@ Public Class Fom_Miruzo
 
     Private Sub MenuExtensionInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuExtensionInfo.Click
         Dim infoText As String = "みる蔵は現在、下記の画像ファイルを表示可能です。" & Environment.NewLine
-        Dim imageEncoders() As System.Drawing.Imaging.ImageCodecInfo
-        imageEncoders = System.Drawing.Imaging.ImageCodecInfo.GetImageDecoders
-        For Each Info As System.Drawing.Imaging.ImageCodecInfo In imageEncoders
+        Dim imageDecoders() As System.Drawing.Imaging.ImageCodecInfo
+        imageDecoders = System.Drawing.Imaging.ImageCodecInfo.GetImageDecoders
+        For Each Info As System.Drawing.Imaging.ImageCodecInfo In imageDecoders
             infoText &= Environment.NewLine & " " & Info.FormatDescription & Chr(9) & "(" & Info.FilenameExtension & ")"
         Next
         MsgBox(infoText)
@@ -942,7 +942,7 @@ Public Class Fom_Miruzo
     Private Sub Picbox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PicBox1.Paint
 
         '補間方法設定
-        Select Case DPI
+        Select Case DrawingPattern
             Case Is = 0
                 e.Graphics.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.Default
             Case Is = 1
@@ -990,7 +990,7 @@ Public Class Fom_Miruzo
             If PicCtr >= 0 Then
                 If Ctl_FileAccess.ChkFile(main.OpenImage(CInt(main.PicPoint))) = True Then
                     Try
-                        e.Graphics.DrawImage(_Image, Ctl_Image.getAngle(Me.PicBox1.Size, _Image.Size))
+                        e.Graphics.DrawImage(_Image, Ctl_Image.GetDisplayRect(Me.PicBox1.Size, _Image.Size))
                     Catch
                         ' On a drawing failure the list is cleared and End stops the process at
                         ' once, without running the Closing handler, so the window bounds and the

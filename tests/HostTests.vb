@@ -58,7 +58,7 @@ Public Class HostTests
         f.MenuKabe.PerformClick()
         Dim wallpaper As String = Path.Combine(ExeDir, "壁紙", "Miruzo.bmp")
         Using saved As Image = Image.FromFile(wallpaper)
-            Assert.Equal(Ctl_Image.getAngle(Screen.GetBounds(f).Size, New Size(40, 30)).Size, saved.Size)
+            Assert.Equal(Ctl_Image.GetDisplayRect(Screen.GetBounds(f).Size, New Size(40, 30)).Size, saved.Size)
         End Using
         Assert.Contains("SystemParametersInfo SPI_SETDESKWALLPAPER " & wallpaper, Reported())
         Assert.Equal("0", Registry.CurrentUser.OpenSubKey("Control Panel\Desktop").GetValue("TileWallpaper"))

@@ -75,8 +75,8 @@ Public Class ViewerTests
 
     <Fact>
     Public Sub Fit_KeepsTheAspectAndCentresInTheBox()
-        Assert.Equal(New Rectangle(100, 0, 400, 600), Ctl_Image.getAngle(New Size(600, 600), New Size(200, 300)))
-        Assert.Equal(New Rectangle(0, 150, 600, 300), Ctl_Image.getAngle(New Size(600, 600), New Size(400, 200)))
+        Assert.Equal(New Rectangle(100, 0, 400, 600), Ctl_Image.GetDisplayRect(New Size(600, 600), New Size(200, 300)))
+        Assert.Equal(New Rectangle(0, 150, 600, 300), Ctl_Image.GetDisplayRect(New Size(600, 600), New Size(400, 200)))
     End Sub
 
     <Fact>
