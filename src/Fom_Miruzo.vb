@@ -225,7 +225,7 @@ Public Class Fom_Miruzo
 
 		'終了メッセージ
 		If Ctl_Ini.GetIniData(sFname, "Option", "EndMsg", CStr(-1)) = True Then
-			If MsgBox("終了しますか?", 36) = MsgBoxResult.Yes Then
+			If MsgBox("終了しますか?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.Yes Then
 				Call End_rtn()
 			Else
 				eventArgs.Cancel = True
@@ -309,7 +309,7 @@ Public Class Fom_Miruzo
 		If PicCtr > -1 Then
 			If MsgBox(CStr(main.OpenImage(CInt(main.PicPoint))) & "を削除します。", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 				Dim lngErrCode As Integer
-				Dim DelFlg As Short = 80
+				Dim DelFlg As Integer = Ctl_SHFileOperation.FOF_ALLOWUNDO Or Ctl_SHFileOperation.FOF_NOCONFIRMATION
                 lngErrCode = Ctl_SHFileOperation.ExKill(Me.Handle.ToInt32(), main.OpenImage(CInt(main.PicPoint)), DelFlg)
                 If lngErrCode = 0 Then
                     main.OpenImage.Remove(main.OpenImage(CInt(main.PicPoint)))
@@ -741,7 +741,7 @@ Public Class Fom_Miruzo
             If Ctl_FileAccess.ChkFile(main.OpenImage(CInt(main.PicPoint))) = True Then
                 With udtCInfo
                     .cbSize = Len(udtCInfo)
-                    .fMask = (&H8 Or &H4)
+                    .fMask = Ctl_ShellExecuteEx.SEE_MASK_INVOKEIDLIST
                     .hWnd = Me.Handle.ToInt32()
                     .lpVerb = "properties"
                     .lpFile = CStr(main.OpenImage(main.PicPoint))
