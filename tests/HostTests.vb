@@ -1,6 +1,6 @@
 Imports Microsoft.Win32
 
-''' <summary>J10, J13, J14, J16, J17 and shortcuts: the jobs that end in a Windows host's stand-in</summary>
+''' <summary>Delete, wallpaper, properties, the file manager, the manual and shortcuts: the jobs that end in a Windows host's stand-in</summary>
 Public Class HostTests
     Inherits Harness
 
@@ -16,7 +16,7 @@ Public Class HostTests
     End Function
 
     <Fact>
-    Public Sub J10_DeleteMovesTheFileToTheTrashAndShowsTheNext()
+    Public Sub DeleteMovesTheFileToTheTrashAndShowsTheNext()
         Dim a As String = Picture("a.png", 10), b As String = Picture("b.png", 20)
         Start()
         main.OpenImage.AddRange({a, b})
@@ -50,7 +50,7 @@ Public Class HostTests
     End Sub
 
     <Fact>
-    Public Sub J13_WallpaperIsTheImageScaledToTheScreen()
+    Public Sub WallpaperIsTheImageScaledToTheScreen()
         Dim f As Fom_Miruzo = Start()
         main.OpenImage.Add(Picture("a.png", 40, 30))
         Press(Keys.Enter)
@@ -65,7 +65,7 @@ Public Class HostTests
     End Sub
 
     <Fact>
-    Public Sub J14_PropertiesHandTheFileToTheShell()
+    Public Sub PropertiesHandTheFileToTheShell()
         Dim a As String = Picture("a.png")
         Start()
         main.OpenImage.Add(a)
@@ -75,7 +75,7 @@ Public Class HostTests
     End Sub
 
     <Fact>
-    Public Sub J16_FileManagerIsStartedWithTheFileSelected()
+    Public Sub FileManagerIsStartedWithTheFileSelected()
         Dim a As String = Picture("a.png")
         Dim stubs As String = Path.GetFullPath(Path.Combine(ExeDir, "..", "..", "..", "..", "stubs"))
         Environment.SetEnvironmentVariable("PATH", stubs & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
@@ -87,7 +87,7 @@ Public Class HostTests
     End Sub
 
     <Fact>
-    Public Sub J17_TheManualShipsBesideTheProgram()
+    Public Sub TheManualShipsBesideTheProgram()
         Dim manual As String = Path.Combine(Ctl_FileAccess.GetDir(Ctl_Ini.GetIniPath()), "取扱説明書.txt")
         Assert.Contains("Shift+B", File.ReadAllText(manual))
     End Sub

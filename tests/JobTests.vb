@@ -1,7 +1,7 @@
 Imports System.Drawing.Imaging
 Imports System.Text
 
-''' <summary>J4-J9, J11, J12, J18, J19 and printing: the viewer's own jobs, through its keys and menus</summary>
+''' <summary>Opening, dropping, slideshow, rotation, bookmarks, jump, options, window size, formats, about and printing: the viewer's own jobs, through its keys and menus</summary>
 Public Class JobTests
     Inherits Harness
 
@@ -20,7 +20,7 @@ Public Class JobTests
     End Function
 
     <Fact>
-    Public Sub J4_OpenDialogReplacesTheListWithTheChosenFiles()
+    Public Sub OpenDialogReplacesTheListWithTheChosenFiles()
         Dim a As String = Picture("sub/a.png"), b As String = Picture("sub/b.png")
         Start()
         main.OpenImage.Add(Picture("old.png"))
@@ -33,7 +33,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J5_DropReplacesTheListUnlessNothingUsableIsDropped()
+    Public Sub DropReplacesTheListUnlessNothingUsableIsDropped()
         Dim a As String = Picture("a.png"), b As String = Picture("d/b.png")
         Dim f As Fom_Miruzo = Start()
         Drop(Path.Combine(Work, "d"), a)
@@ -51,7 +51,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J6_SlideshowFollowsIntervalAndDirectionAndStopsItself()
+    Public Sub SlideshowFollowsIntervalAndDirectionAndStopsItself()
         SetIni("Option", "Interval", "0.05")
         Dim f As Fom_Miruzo = Start()
         main.OpenImage.AddRange({Picture("a.png"), Picture("b.png"), Picture("c.png")})
@@ -75,7 +75,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J7_RotationTurnsTheImageAndEnterUndoesIt()
+    Public Sub RotationTurnsTheImageAndEnterUndoesIt()
         Dim file As String = Path.Combine(Work, "r.png")
         Using bmp As New Bitmap(40, 30)
             bmp.SetPixel(0, 0, Color.Red)
@@ -100,7 +100,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J8_BookmarkSavesAndRestoresTheListAndMarkedImage()
+    Public Sub BookmarkSavesAndRestoresTheListAndMarkedImage()
         Dim list() As String = {Picture("画像1.png"), Picture("画像2.png")}
         Dim mark As String = Path.Combine(Work, "栞.mbm")
         Start()
@@ -138,7 +138,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J9_JumpShowsTheChosenImageAndCancelKeepsTheCurrentOne()
+    Public Sub JumpShowsTheChosenImageAndCancelKeepsTheCurrentOne()
         Dim list() As String = {Picture("a.png"), Picture("b.png"), Picture("c.png")}
         Start()
         main.OpenImage.AddRange(list)
@@ -172,7 +172,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J11_OptionsApplyAtOnceAndRefuseAZeroInterval()
+    Public Sub OptionsApplyAtOnceAndRefuseAZeroInterval()
         SetIni("Print", "PaperSize", "A5")
         SetIni("Print", "Vertical", "0")
         Dim f As Fom_Miruzo = Start()
@@ -234,7 +234,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J12_WindowSizeChangesAndComesBackAtTheNextStart()
+    Public Sub WindowSizeChangesAndComesBackAtTheNextStart()
         SetIni("Option", "EndMsg", "0")
         Dim f As Fom_Miruzo = Start()
         f.MenuMinWindow.PerformClick()
@@ -255,7 +255,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J18_SupportedFormatsListEveryDecoder()
+    Public Sub SupportedFormatsListEveryDecoder()
         Dim text As String = Nothing
         Start()
         OnModal(Sub(m)
@@ -269,7 +269,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J19_AboutShowsNameAndVersionAndCloses()
+    Public Sub AboutShowsNameAndVersionAndCloses()
         Dim text As String = Nothing, about As Fom_About = Nothing
         Start()
         OnModal(Sub(d)

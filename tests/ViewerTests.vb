@@ -1,11 +1,11 @@
 Imports System.Text
 
-''' <summary>J1, J2, J3 and J20: opening, resuming, paging and exit</summary>
+''' <summary>Start, resume, paging and exit: opening, resuming, paging and exit</summary>
 Public Class ViewerTests
     Inherits Harness
 
     <Fact>
-    Public Sub J1_StartKeepsTheSortedImagesOfTheFolderTree()
+    Public Sub StartKeepsTheSortedImagesOfTheFolderTree()
         ' Sorted first must be a/x.PNG: the non-image, the folder "0 " and an unsorted or flat walk
         ' would each put another folder into OpenDir.
         Picture("b.png")
@@ -25,7 +25,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Public Sub J2_StartWithoutArgumentResumesTheLastListAndImage()
+    Public Sub StartWithoutArgumentResumesTheLastListAndImage()
         Dim list() As String = {Picture("a.png"), Picture("b.png"), Picture("c.png")}
         SetIni("Option", "EndMsg", "0")
         Start()
@@ -43,7 +43,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Public Sub J3_PagingWrapsAtBothEnds()
+    Public Sub PagingWrapsAtBothEnds()
         Dim f As Fom_Miruzo = Start()
         Assert.Equal(f.ClientSize, f.PicBox1.Size)
         main.OpenImage.AddRange({Picture("a.png", 10), Picture("b.png", 20), Picture("c.png", 30)})
@@ -80,7 +80,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Public Sub J20_ExitAsksThenSavesBoundsAndList()
+    Public Sub ExitAsksThenSavesBoundsAndList()
         Dim a As String = Picture("a.png"), b As String = Picture("b.png")
         Dim f As Fom_Miruzo = Start()
         main.OpenImage.AddRange({a, b})
