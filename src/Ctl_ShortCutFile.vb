@@ -12,8 +12,8 @@ Module Ctl_ShortCutFile
         ' CreateShortcut only loads the shortcut here; nothing is saved, so the .lnk file stays
         ' unchanged.
         Dim objWsh As Object = CreateObject("WScript.shell")
-        Dim j As Object = objWsh.CreateShortcut(ShortCutFile)
-        Return j.TargetPath
+        Dim objLink As Object = objWsh.CreateShortcut(ShortCutFile)
+        Return objLink.TargetPath
     End Function
 
 End Module

@@ -54,8 +54,7 @@ Public Class Fom_Print
     End Sub
 
     Private Sub Ok_Button_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Ok_Button.Click
-        Const right As Boolean = True
-        If PageList.SelectedIndex > -1 And Me.Enabled = right Then
+        If PageList.SelectedIndex > -1 And Me.Enabled = True Then
             SelectPointCount = PageList.SelectedIndices.Count - 1
             For int1 As Long = 0 To SelectPointCount
                 ReDim Preserve SelectPoint(int1)
@@ -87,10 +86,9 @@ Public Class Fom_Print
     End Sub
 
     Private Sub PageList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PageList.SelectedIndexChanged
-        Const right As Boolean = True
         ' The form is disabled while all pages are being selected, so this skips the copy and
         ' preview for each single selection.
-        If PageList.SelectedIndex > -1 And Me.Enabled = right Then
+        If PageList.SelectedIndex > -1 And Me.Enabled = True Then
             SelectPointCount = PageList.SelectedIndices.Count - 1
             For int1 As Long = 0 To SelectPointCount
                 ReDim Preserve SelectPoint(int1)
@@ -117,8 +115,7 @@ Public Class Fom_Print
     End Sub
 
     Private Sub RBut_AllPage_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RBut_AllPage.CheckedChanged
-        Const right As Boolean = True
-        If RBut_AllPage.Checked = right Then
+        If RBut_AllPage.Checked = True Then
             ' Disabling the form makes SelectedIndexChanged skip its work while every entry is
             ' selected one by one.
             Me.Enabled = False
@@ -142,8 +139,7 @@ Public Class Fom_Print
     End Sub
 
     Private Sub RBut_SelectPage_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RBut_SelectPage.CheckedChanged
-        Const right As Boolean = True
-        If RBut_SelectPage.Checked = right Then
+        If RBut_SelectPage.Checked = True Then
             Me.PageList.ClearSelected()
             Me.PageList.SelectedIndex = main.PicPoint   '表示中のページを選択
             Me.PageList.Enabled = True
@@ -208,7 +204,6 @@ Public Class Fom_Print
     End Sub
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
-        Const right As Boolean = True
         e.Graphics.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic   '補間方法
 
         For int1 As Long = PagePoint To SelectPointCount
@@ -246,7 +241,7 @@ Public Class Fom_Print
             PicHeight = Height * Scale	'描画するパス高さ
 
             ' -1 is the numeric value of True in Visual Basic.
-            If Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), "Print", "Horizontal", -1) = right Then
+            If Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), "Print", "Horizontal", -1) = True Then
                 ' Centring uses the whole page, not the margin area, so a centred image ignores
                 ' the margins on that axis.
                 LeftMargin = (e.PageBounds.Width - PicWidth) / 2 '左	左右中央
@@ -254,7 +249,7 @@ Public Class Fom_Print
                 LeftMargin = e.PageSettings.Margins.Left        '左
             End If
 
-            If Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), "Print", "Vertical", -1) = right Then
+            If Ctl_Ini.GetIniData(Ctl_Ini.GetIniPath(), "Print", "Vertical", -1) = True Then
                 TopMargin = (e.PageBounds.Height - PicHeight) / 2 '上	上下中央
             Else
                 TopMargin = e.PageSettings.Margins.Top
